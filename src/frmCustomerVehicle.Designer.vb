@@ -239,8 +239,7 @@ Partial Class frmCustomerVehicle
         '
         'conCars
         '
-        Me.conCars.ConnectionString = "workstation id=dbhost.example;packet size=4096;integrated security=SSPI;data source=dbhost.example" & _
-            ";persist security info=False;initial catalog=Cars"
+        Me.conCars.ConnectionString = My.Settings.CarsConnectionString
         '
         'daVehicle
         '
