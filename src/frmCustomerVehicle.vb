@@ -30,6 +30,10 @@ Public Class frmCustomerVehicle
         ' The key must match the dataset and "Vehicle" path used by the control bindings, or the
         ' manager tracks a separate position.
         bmCars = Me.BindingContext(Me.DsCustomerVehicle2, "Vehicle")
+        ' Mono's combo box takes its list from the DataSource alone, without the "Vehicle" path of
+        ' DisplayMember, so it is given bmCars' own list and moves bmCars when an item is picked.
+        cboInvID.DataSource = CType(bmCars, CurrencyManager).List
+        cboInvID.DisplayMember = "Inv_ID"
 
         ' Add an event handler for position changed.
         AddHandler bmCars.PositionChanged, AddressOf PosChanged
@@ -118,6 +122,15 @@ Public Class frmCustomerVehicle
 
     End Sub
 
+    Private Sub cboInvID_SelectedIndexChanged(ByVal sender As System.Object, _
+        ByVal e As System.EventArgs) _
+        Handles cboInvID.SelectedIndexChanged
+
+        If Not bmCars Is Nothing AndAlso cboInvID.Enabled AndAlso Not cboInvID.SelectedItem Is Nothing Then
+            bmCars.Position = CType(bmCars, CurrencyManager).List.IndexOf(cboInvID.SelectedItem)
+        End If
+    End Sub
+
     Private Sub btnDelete_Click(ByVal sender As System.Object, _
       ByVal e As System.EventArgs) _
       Handles btnDelete.Click
@@ -135,7 +148,6 @@ Public Class frmCustomerVehicle
                     End If
                 End With
             End If
-            DsCustomerVehicle2.AcceptChanges()
         Catch objException As Exception
             MessageBox.Show(objException.Message)
         End Try
@@ -161,7 +173,13 @@ Public Class frmCustomerVehicle
         Else
             ' This discards the row made by AddNew, or the pending field changes, because it has
             ' not been ended.
+            ' Mono pushes the cancelled new row to the fields unless binding is suspended, raises no
+            ' PositionChanged for it, and leaves the combo box without a selection.
+            bmCars.SuspendBinding()
             bmCars.CancelCurrentEdit()
+            bmCars.ResumeBinding()
+            PosChanged(sender, e)
+            cboInvID.SelectedIndex = bmCars.Position
             btnAdd.Text = "&Add"
             Call LockControls()
             cboInvID.Enabled = True
@@ -169,6 +187,11 @@ Public Class frmCustomerVehicle
     End Sub
 
     Private Sub LockControls()
+        ' Mono writes every bound value back whenever the form validates, even unchanged, which
+        ' marks the vehicle as changed; so the fields write back only while they are unlocked.
+        For Each bndField As Binding In bmCars.Bindings
+            bndField.DataSourceUpdateMode = DataSourceUpdateMode.Never
+        Next
         grpNavigation.Enabled = True
         txtInvID.ReadOnly = True
         txtInvID.BorderStyle = BorderStyle.FixedSingle
@@ -188,6 +211,9 @@ Public Class frmCustomerVehicle
         ' Moving the position ends the current edit, so navigation is blocked until Save or
         ' Cancel.
         grpNavigation.Enabled = False
+        For Each txtField As TextBox In New TextBox() {txtInvID, txtManufacturer, txtModel, txtCarSize}
+            txtField.DataBindings("Text").DataSourceUpdateMode = DataSourceUpdateMode.OnValidation
+        Next
         txtInvID.ReadOnly = False
         txtInvID.BorderStyle = BorderStyle.Fixed3D
         txtManufacturer.ReadOnly = False
