@@ -328,9 +328,9 @@ Public Class frmCustomerVehicle
                 DsCustomerVehicle2.AcceptChanges()
 
             Catch eException As Exception
-                ' The error is reported here and not rethrown, so the caller carries on as after a
-                ' successful save.
+                ' The error is reported here and rethrown, so the caller knows the save failed.
                 MessageBox.Show("Here is an error:  " & eException.Message)
+                Throw
             End Try
         End If
 
@@ -342,7 +342,8 @@ Public Class frmCustomerVehicle
     Handles MyBase.Closing
 
         Dim result As DialogResult
-        ' Yes saves and closes, No closes and drops the changes, and Cancel keeps the form open.
+        ' Yes saves and closes (or keeps the form open if the save fails), No closes and drops the
+        ' changes, and Cancel keeps the form open.
         If DsCustomerVehicle2.HasChanges Then
             ' Display a MessageBox asking whether to save changes.
             result = MessageBox.Show _
@@ -354,6 +355,8 @@ Public Class frmCustomerVehicle
 
                 Catch objException As Exception
                     MessageBox.Show(objException.Message, "Error")
+                    ' Keep the form open, so the unsaved changes are not lost.
+                    e.Cancel = True
                 End Try
             ElseIf (result = DialogResult.Cancel) Then
                 ' Stop Closed event.

@@ -232,13 +232,16 @@ Public Class frmCustomerVehicleTests
     End Sub
 
     <Fact>
-    Public Sub SaveRefusedByTheDatabaseShowsItsMessageAndKeepsTheChanges()
+    Public Sub SaveRefusedByTheDatabaseShowsItsMessageAndKeepsTheFormOpen()
         Dim frm As frmCustomerVehicle = OpenForm()
         AddCustomer(frm, "555-0103")
-        ExitForm(frm, "Yes", "OK")
+        ExitForm(frm, "Yes", "OK", "OK")
         Assert.StartsWith(": Here is an error:  ", shown(1))
         Assert.Contains("UNIQUE constraint failed: Customer.Phone", shown(1))
+        Assert.StartsWith("Error: ", shown(2))
+        Assert.False(frm.IsDisposed)
         Assert.True(frm.DsCustomerVehicle2.HasChanges)
+        ExitForm(frm, "No")
         Assert.Equal(strFirst, Shows(OpenForm()))
     End Sub
 End Class
