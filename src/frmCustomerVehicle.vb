@@ -22,7 +22,7 @@ Public Class frmCustomerVehicle
         Application.Run(New frmCustomerVehicle())
     End Sub
 
-    Private Sub FormVehicleCustomer_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmCustomerVehicle_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         Me.daVehicle.Fill(Me.DsCustomerVehicle2)
         Me.daCustomer.Fill(Me.DsCustomerVehicle2)
@@ -337,7 +337,7 @@ Public Class frmCustomerVehicle
     End Sub
 
 
-    Private Sub frmCustomers_Closing(ByVal sender As Object, _
+    Private Sub frmCustomerVehicle_Closing(ByVal sender As Object, _
     ByVal e As System.ComponentModel.CancelEventArgs) _
     Handles MyBase.Closing
 
