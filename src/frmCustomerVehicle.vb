@@ -83,9 +83,7 @@ Public Class frmCustomerVehicle
         ' Returns the number of the last position
         ' for the data source.
 
-        Dim intLastPosition As Integer
-        intLastPosition = bmCars.Count - 1
-        Return (intLastPosition)
+        Return bmCars.Count - 1
 
     End Function
 
